@@ -87,13 +87,13 @@ Public Class frmMain
 
             ' Every property is set again on each page, because the QR settings from the previous
             ' page stay on the control.
-            AxRenlaLia1.Symbology = enumSYMBOLOGY.enumUPC_A
-            AxRenlaLia1.Orientation = enumORIENTATION.enumORIENTATION_0
+            AxRenlaLia1.Symbology = enumSYMBOLOGY.UPC_A
+            AxRenlaLia1.Orientation = enumORIENTATION.Degrees_0
             AxRenlaLia1.TopText = "UPC A Example"
             AxRenlaLia1.BottomText = ""
             AxRenlaLia1.Barcode = "12345678901212345"
-            AxRenlaLia1.Border = enumBORDER.enumBorder_Rectangle
-            AxRenlaLia1.UnitOfMeasure = enumUNIT_OF_MEASURE.enumINCHES
+            AxRenlaLia1.Border = enumBORDER.Thin_Solid
+            AxRenlaLia1.UnitOfMeasure = enumUNIT_OF_MEASURE.Unit_Inch
             AxRenlaLia1.PictureWidth = 2.5
 
             ' Dividing by 2540 turns hundredths of a millimetre into inches, since 25.4 mm is 2540
@@ -113,11 +113,11 @@ Public Class frmMain
             ev.Graphics.DrawImage(AxRenlaLia1.Picture, nDrawLeftInch, nDrawTopInch)
 
             ' -- down the page
-            AxRenlaLia1.Symbology = enumSYMBOLOGY.enumQR_CODE
+            AxRenlaLia1.Symbology = enumSYMBOLOGY.QR_Code
             AxRenlaLia1.TopText = "QR Code"
             AxRenlaLia1.Barcode = "http://qrcode-demo.example/"
-            AxRenlaLia1.UnitOfMeasure = enumUNIT_OF_MEASURE.enumINCHES
-            AxRenlaLia1.Border = enumBORDER.enumBorder_None
+            AxRenlaLia1.UnitOfMeasure = enumUNIT_OF_MEASURE.Unit_Inch
+            AxRenlaLia1.Border = enumBORDER.No_Border
             AxRenlaLia1.PictureWidth = 2
 
             nWidthInch = (AxRenlaLia1.Picture.PhysicalDimension.Width / 2540.0F)  ' width of picture

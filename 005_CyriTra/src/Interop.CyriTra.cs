@@ -558,11 +558,291 @@ namespace CyriTra
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(108)]
 		public virtual extern bool LoadProperties([In, MarshalAs(UnmanagedType.BStr)] string progName);
+
+		[DispId(1)]
+		public virtual extern string Barcode
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.BStr)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In, MarshalAs(UnmanagedType.BStr)] set;
+		}
+
+		[DispId(2)]
+		public virtual extern string BottomText
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.BStr)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In, MarshalAs(UnmanagedType.BStr)] set;
+		}
+
+		[DispId(3)]
+		public virtual extern string TopText
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.BStr)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In, MarshalAs(UnmanagedType.BStr)] set;
+		}
+
+		[DispId(4)]
+		public virtual extern enumORIENTATION Orientation
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(5)]
+		public virtual extern enumB_T_POSITION BarcodeTextPosition
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(6)]
+		public virtual extern bool BarcodeTextVisible
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(7)]
+		public virtual extern enumALIGNMENT BottomTextAlignment
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(8)]
+		public virtual extern enumALIGNMENT TopTextAlignment
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(9)]
+		public virtual extern bool StretchBarcodeText
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(10)]
+		public virtual extern bool BearerBars
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(11)]
+		public virtual extern float BarcodeHeight
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(12), ComAliasName("stdole.IFontDisp")]
+		public virtual extern stdole.IFontDisp BarcodeTextFont
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In, MarshalAs(UnmanagedType.Interface)] set;
+		}
+
+		[DispId(13), ComAliasName("stdole.IFontDisp")]
+		public virtual extern stdole.IFontDisp TopTextFont
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In, MarshalAs(UnmanagedType.Interface)] set;
+		}
+
+		[DispId(14), ComAliasName("stdole.IFontDisp")]
+		public virtual extern stdole.IFontDisp BottomTextFont
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In, MarshalAs(UnmanagedType.Interface)] set;
+		}
+
+		[DispId(15)]
+		public virtual extern enumBORDER Border
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(16)]
+		public virtual extern float NarrowBarWidth
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(17)]
+		public virtual extern enumQUIET_ZONE QuietZone
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(18)]
+		public virtual extern enumBAR_RATIO WideToNarrowRatio
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(19)]
+		public virtual extern bool AutoSize
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(20)]
+		public virtual extern enumSYMBOLOGY Symbology
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(21)]
+		public virtual extern enumOPTIONAL_CHECK OptionalCheckChar
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(22)]
+		public virtual extern enumUNIT_OF_MEASURE UnitOfMeasure
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(23)]
+		public virtual extern float PictureWidth
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(24)]
+		public virtual extern float PictureHeight
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(25)]
+		public virtual extern float BarcodeWidth
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+		}
+
+		[DispId(26)]
+		public virtual extern float QuietZoneWidth
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+		}
+
+		[DispId(27)]
+		public virtual extern float QuietZoneHeight
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+		}
+
+		[DispId(30)]
+		public virtual extern enumPDF417_ERROR_CORRECTION_LEVEL PDF417ErrorCorrectionLevel
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(31)]
+		public virtual extern int PDF417Columns
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(32)]
+		public virtual extern bool PDF417Truncated
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(33)]
+		public virtual extern enumPDF417_ROW_HEIGHT PDF417RowHeight
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(34)]
+		public virtual extern enumDATAMATRIX_SIZE DataMatrixSize
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(35)]
+		public virtual extern enumQRCODE_SIZE QRCodeSize
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(36)]
+		public virtual extern enumQRCODE_ERROR_CORRECTION_LEVEL QRCodeErrorCorrectionLevel
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(-501), ComAliasName("stdole.OLE_COLOR")]
+		public virtual extern uint BackColor
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(-502)]
+		public virtual extern enumBKSTYLE BackStyle
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(-513), ComAliasName("stdole.OLE_COLOR")]
+		public virtual extern uint ForeColor
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(-514)]
+		public virtual extern bool Enabled
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(-523), ComAliasName("stdole.IPictureDisp")]
+		public virtual extern stdole.IPictureDisp Picture
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get;
+		}
+		public virtual extern event _IWizEvents_ClickEventHandler Click;
+
+		public virtual extern event _IWizEvents_DblClickEventHandler DblClick;
+
+		public virtual extern event _IWizEvents_MouseMoveEventHandler MouseMove;
+
+		public virtual extern event _IWizEvents_MouseDownEventHandler MouseDown;
+
+		public virtual extern event _IWizEvents_MouseUpEventHandler MouseUp;
+
+		public virtual extern event _IWizEvents_ResizeEventHandler Resize;
 	}
 
 	/// <summary>
 	/// Dual interface (TypeLibType 4160). Early-bound calls use vtable slots taken from declaration
-	/// order, so members must not be reordered, added or removed here.
+	/// order, so members must keep the number and order of the control's type library.
 	/// </summary>
 	[Guid("DB89BAA9-02FC-46BE-9E63-FA0E248B07B1")]
 	[ComImport]
@@ -623,6 +903,275 @@ namespace CyriTra
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(108)]
 		bool LoadProperties([In, MarshalAs(UnmanagedType.BStr)] string progName);
+
+		[DispId(1)]
+		string Barcode
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.BStr)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In, MarshalAs(UnmanagedType.BStr)] set;
+		}
+
+		[DispId(2)]
+		string BottomText
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.BStr)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In, MarshalAs(UnmanagedType.BStr)] set;
+		}
+
+		[DispId(3)]
+		string TopText
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.BStr)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In, MarshalAs(UnmanagedType.BStr)] set;
+		}
+
+		[DispId(4)]
+		enumORIENTATION Orientation
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(5)]
+		enumB_T_POSITION BarcodeTextPosition
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(6)]
+		bool BarcodeTextVisible
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(7)]
+		enumALIGNMENT BottomTextAlignment
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(8)]
+		enumALIGNMENT TopTextAlignment
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(9)]
+		bool StretchBarcodeText
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(10)]
+		bool BearerBars
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(11)]
+		float BarcodeHeight
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(12), ComAliasName("stdole.IFontDisp")]
+		stdole.IFontDisp BarcodeTextFont
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In, MarshalAs(UnmanagedType.Interface)] set;
+		}
+
+		[DispId(13), ComAliasName("stdole.IFontDisp")]
+		stdole.IFontDisp TopTextFont
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In, MarshalAs(UnmanagedType.Interface)] set;
+		}
+
+		[DispId(14), ComAliasName("stdole.IFontDisp")]
+		stdole.IFontDisp BottomTextFont
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In, MarshalAs(UnmanagedType.Interface)] set;
+		}
+
+		[DispId(15)]
+		enumBORDER Border
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(16)]
+		float NarrowBarWidth
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(17)]
+		enumQUIET_ZONE QuietZone
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(18)]
+		enumBAR_RATIO WideToNarrowRatio
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(19)]
+		bool AutoSize
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(20)]
+		enumSYMBOLOGY Symbology
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(21)]
+		enumOPTIONAL_CHECK OptionalCheckChar
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(22)]
+		enumUNIT_OF_MEASURE UnitOfMeasure
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(23)]
+		float PictureWidth
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(24)]
+		float PictureHeight
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(25)]
+		float BarcodeWidth
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+		}
+
+		[DispId(26)]
+		float QuietZoneWidth
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+		}
+
+		[DispId(27)]
+		float QuietZoneHeight
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+		}
+
+		[DispId(30)]
+		enumPDF417_ERROR_CORRECTION_LEVEL PDF417ErrorCorrectionLevel
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(31)]
+		int PDF417Columns
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(32)]
+		bool PDF417Truncated
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(33)]
+		enumPDF417_ROW_HEIGHT PDF417RowHeight
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(34)]
+		enumDATAMATRIX_SIZE DataMatrixSize
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(35)]
+		enumQRCODE_SIZE QRCodeSize
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(36)]
+		enumQRCODE_ERROR_CORRECTION_LEVEL QRCodeErrorCorrectionLevel
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(-501), ComAliasName("stdole.OLE_COLOR")]
+		uint BackColor
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(-502)]
+		enumBKSTYLE BackStyle
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(-513), ComAliasName("stdole.OLE_COLOR")]
+		uint ForeColor
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(-514)]
+		bool Enabled
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] get;
+			[MethodImpl(MethodImplOptions.InternalCall)] [param: In] set;
+		}
+
+		[DispId(-523), ComAliasName("stdole.IPictureDisp")]
+		stdole.IPictureDisp Picture
+		{
+			[MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get;
+		}
 	}
 
 	/// <summary>
@@ -662,6 +1211,56 @@ namespace CyriTra
 		[DispId(6)]
 		[MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
 		void Resize();
+	}
+
+	/// <summary>
+	/// The coclass interface: IWiz for calls and _IWizEvents_Event for .NET events.
+	/// </summary>
+	[Guid("DB89BAA9-02FC-46BE-9E63-FA0E248B07B1")]
+	[CoClass(typeof(RenlaLiaClass))]
+	[ComImport]
+	public interface RenlaLia : IWiz, _IWizEvents_Event
+	{
+	}
+
+	/// <summary>
+	/// .NET events of _IWizEvents. The runtime creates _IWizEvents_EventProvider from the
+	/// ComEventInterface attribute, with the control as its connection point container.
+	/// </summary>
+	[ComEventInterface(typeof(_IWizEvents), typeof(_IWizEvents_EventProvider))]
+	[TypeLibType((short)16)]
+	[ComVisible(false)]
+	public interface _IWizEvents_Event
+	{
+		event _IWizEvents_ClickEventHandler Click;
+
+		event _IWizEvents_DblClickEventHandler DblClick;
+
+		event _IWizEvents_MouseMoveEventHandler MouseMove;
+
+		event _IWizEvents_MouseDownEventHandler MouseDown;
+
+		event _IWizEvents_MouseUpEventHandler MouseUp;
+
+		event _IWizEvents_ResizeEventHandler Resize;
+	}
+
+	/// <summary>
+	/// Dispatch-only property-change event interface; it declares no methods.
+	/// </summary>
+	[Guid("C5CA91F5-CB5A-4595-9960-71A08BC815E4")]
+	[ComImport]
+	[InterfaceType((short)2)]
+	[TypeLibType((short)4096)]
+	public interface _IRenlaLiaPropEvents
+	{
+	}
+
+	[ComEventInterface(typeof(_IRenlaLiaPropEvents), typeof(_IRenlaLiaPropEvents_EventProvider))]
+	[TypeLibType((short)16)]
+	[ComVisible(false)]
+	public interface _IRenlaLiaPropEvents_Event
+	{
 	}
 
 	/// <summary>

@@ -1,0 +1,33 @@
+#!/usr/bin/env bash
+# ./run.sh test   installs what is missing, builds every part and runs every test.
+# ./run.sh start  installs what is missing, builds, and starts the example program on Mono.
+set -eu
+cd "$(dirname "$0")"
+pids=()
+trap 'for p in "${pids[@]}"; do kill "$p" 2>/dev/null || true; done' EXIT
+
+need=()
+command -v mono >/dev/null || need+=(mono-complete)
+command -v Xvfb >/dev/null || need+=(xvfb)
+if [ ${#need[@]} -gt 0 ]; then
+  apt-get update -qq
+  DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${need[@]}"
+fi
+
+# A display: Xvfb only where none is set.
+if [ -z "${DISPLAY:-}" ]; then
+  n=90; while [ -e /tmp/.X$n-lock ]; do n=$((n + 1)); done
+  Xvfb :$n -screen 0 1280x1024x24 >/dev/null 2>&1 & pids+=($!)
+  export DISPLAY=:$n
+  for _ in $(seq 50); do [ -e /tmp/.X11-unix/X$n ] && break; sleep 0.1; done
+fi
+
+case "${1:-}" in
+  test)
+    dotnet test RenlaLia.slnx ;;
+  start)
+    dotnet build RenlaLia.slnx
+    mono 003_RenlaLiaActiveXVBNET/src/bin/Debug/net48/RenlaLiaActiveXVBNET.exe ;;
+  *)
+    echo "usage: ./run.sh test|start" >&2; exit 2 ;;
+esac
