@@ -114,9 +114,9 @@ namespace Stubs
 		[Category("Barcode")] public enumUNIT_OF_MEASURE UnitOfMeasure { get => Get<enumUNIT_OF_MEASURE>(); set => Set(value); }
 		[Category("Barcode")] public float PictureWidth { get => ToUnit(Get<float>()); set => Set(FromUnit(value)); }
 		[Category("Barcode")] public float PictureHeight { get => ToUnit(Get<float>()); set => Set(FromUnit(value)); }
-		[Category("Barcode")] public float BarcodeWidth => ToUnit(Layout().SymbolWidth);
-		[Category("Barcode")] public float QuietZoneWidth => ToUnit(Layout().QuietWidth);
-		[Category("Barcode")] public float QuietZoneHeight => ToUnit(Layout().QuietHeight);
+		[Category("Barcode")] public float BarcodeWidth => ToUnit(Arrange().SymbolWidth);
+		[Category("Barcode")] public float QuietZoneWidth => ToUnit(Arrange().QuietWidth);
+		[Category("Barcode")] public float QuietZoneHeight => ToUnit(Arrange().QuietHeight);
 		[Category("Barcode")] public enumPDF417_ERROR_CORRECTION_LEVEL PDF417ErrorCorrectionLevel { get => Get<enumPDF417_ERROR_CORRECTION_LEVEL>(); set => Set(value); }
 		[Category("Barcode")] public int PDF417Columns { get => Get<int>(); set => Set(value); }
 		[Category("Barcode")] public bool PDF417Truncated { get => Get<bool>(); set => Set(value); }
@@ -313,9 +313,13 @@ namespace Stubs
 			return alignment == enumALIGNMENT.Left_Align ? StringAlignment.Near : alignment == enumALIGNMENT.Right_Align ? StringAlignment.Far : StringAlignment.Center;
 		}
 
+		private DashStyle BorderStyle => new[] { DashStyle.Solid, DashStyle.Dash, DashStyle.Dot }[((int)Border - 1) % 3];
+
 		private float BorderWidth => Border == enumBORDER.No_Border ? 0f : Border >= enumBORDER.Thick_Solid && Border <= enumBORDER.Thick_Dot ? 106f : 35f;
 
-		private Drawing Layout()
+		private float CornerRadius(RectangleF box) => Math.Min(box.Width, box.Height) / 8;
+
+		private Drawing Arrange()
 		{
 			var d = new Drawing();
 			float width = Get<float>("PictureWidth"), height = Get<float>("PictureHeight");
@@ -405,9 +409,7 @@ namespace Stubs
 			if (BackStyle == enumBKSTYLE.Opaque)
 				using (var back = new SolidBrush(BackColor))
 					g.FillRectangle(back, 0, 0, width, height);
-			g.TranslateTransform(width / 2, height / 2);
-			g.RotateTransform(-(int)Orientation);
-			g.TranslateTransform(-d.Frame.Width / 2, -d.Frame.Height / 2);
+			g.MultiplyTransform(FrameTransform(d));
 			using (var fore = new SolidBrush(ForeColor))
 			{
 				foreach (var bar in d.Bars)
@@ -420,15 +422,25 @@ namespace Stubs
 			if (Border != enumBORDER.No_Border)
 				using (var pen = new Pen(ForeColor, BorderWidth))
 				{
-					pen.DashStyle = new[] { DashStyle.Solid, DashStyle.Dash, DashStyle.Dot }[((int)Border - 1) % 3];
+					pen.DashStyle = BorderStyle;
 					var box = new RectangleF(PointF.Empty, d.Frame);
 					box.Inflate(-BorderWidth / 2, -BorderWidth / 2);
 					if (Border == enumBORDER.Thin_Rd_Solid)
-						using (var path = RoundedRectangle(box, Math.Min(box.Width, box.Height) / 8))
+						using (var path = RoundedRectangle(box, CornerRadius(box)))
 							g.DrawPath(pen, path);
 					else
 						g.DrawRectangle(pen, box.X, box.Y, box.Width, box.Height);
 				}
+		}
+
+		/// <summary>Maps the unrotated frame onto the picture, turned by the Orientation.</summary>
+		private Matrix FrameTransform(Drawing d)
+		{
+			var m = new Matrix();
+			m.Translate(Get<float>("PictureWidth") / 2, Get<float>("PictureHeight") / 2);
+			m.Rotate(-(int)Orientation);
+			m.Translate(-d.Frame.Width / 2, -d.Frame.Height / 2);
+			return m;
 		}
 
 		private static GraphicsPath RoundedRectangle(RectangleF box, float radius)
@@ -451,7 +463,7 @@ namespace Stubs
 			using (var g = Graphics.FromImage(bitmap))
 			{
 				g.ScaleTransform(zoom, zoom);
-				Draw(g, Layout());
+				Draw(g, Arrange());
 			}
 			return bitmap;
 		}
@@ -464,7 +476,7 @@ namespace Stubs
 		{
 			e.Graphics.Clear(BackColor);
 			e.Graphics.ScaleTransform(ClientSize.Width / Get<float>("PictureWidth"), ClientSize.Height / Get<float>("PictureHeight"));
-			Draw(e.Graphics, Layout());
+			Draw(e.Graphics, Arrange());
 		}
 		#endregion
 

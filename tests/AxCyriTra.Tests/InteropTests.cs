@@ -5,6 +5,9 @@ using AxCyriTra;
 using CyriTra;
 using Xunit;
 
+// Windows Forms on Mono takes one UI thread at a time.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 public class InteropTests
 {
 	[Fact]
