@@ -36,7 +36,10 @@ Public Class frmMain
     Private Sub printDoc_PrintPage(ByVal sender As Object, ByVal ev As PrintPageEventArgs)
         ' Draws whatever the control holds, including settings left by the properties dialog or
         ' the multi-page preview.
-        ev.Graphics.DrawImage(AxRenlaLia1.Picture, 100, 100)
+        ' Drawn at the picture's physical size: PhysicalDimension is in hundredths of a millimetre
+        ' and the page unit is hundredths of an inch.
+        Dim picture As Image = AxRenlaLia1.Picture
+        ev.Graphics.DrawImage(picture, 100, 100, picture.PhysicalDimension.Width / 25.4F, picture.PhysicalDimension.Height / 25.4F)
 
         ev.HasMorePages = False
     End Sub
@@ -110,7 +113,7 @@ Public Class frmMain
             nDrawTopInch = objRectAngle.Y / 100.0F + ((objRectAngle.Height / 100.0F - nHeightInch) / 5)
 
 
-            ev.Graphics.DrawImage(AxRenlaLia1.Picture, nDrawLeftInch, nDrawTopInch)
+            ev.Graphics.DrawImage(AxRenlaLia1.Picture, nDrawLeftInch, nDrawTopInch, nWidthInch, nHeightInch)
 
             ' -- down the page
             AxRenlaLia1.Symbology = enumSYMBOLOGY.QR_Code
@@ -130,7 +133,7 @@ Public Class frmMain
             nDrawTopInch = objRectAngle.Y / 100.0F + ((objRectAngle.Height / 100.0F - nHeightInch) * 4 / 5)
 
 
-            ev.Graphics.DrawImage(AxRenlaLia1.Picture, nDrawLeftInch, nDrawTopInch)
+            ev.Graphics.DrawImage(AxRenlaLia1.Picture, nDrawLeftInch, nDrawTopInch, nWidthInch, nHeightInch)
 
         End With
 
@@ -149,7 +152,7 @@ Public Class frmMain
         AxRenlaLia1.ShowProperties()
     End Sub
 
-    Private Sub AxRenlaLia1_ClickEvent(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AxRenlaLia1_ClickEvent(ByVal sender As Object, ByVal e As System.EventArgs) Handles AxRenlaLia1.ClickEvent
         AxRenlaLia1.ShowProperties()
     End Sub
 End Class
