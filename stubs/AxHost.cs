@@ -6,7 +6,6 @@ using System;
 using System.ComponentModel;
 using System.Drawing;
 using System.Linq;
-using System.Runtime.InteropServices;
 using System.Windows.Forms;
 using ComTypes = System.Runtime.InteropServices.ComTypes;
 
@@ -76,17 +75,17 @@ namespace AxCyriTra
 		public void EndInit()
 		{
 			initializing = false;
-			CreateControl(clsid);
+			CreateOcx(clsid);
 		}
 
 		protected override void OnHandleCreated(EventArgs e)
 		{
 			base.OnHandleCreated(e);
 			if (!initializing)
-				CreateControl(clsid);
+				CreateOcx(clsid);
 		}
 
-		private void CreateControl(Guid guid)
+		private void CreateOcx(Guid guid)
 		{
 			if (ocx != null)
 				return;

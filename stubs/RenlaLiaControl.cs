@@ -24,7 +24,6 @@ using ComTypes = System.Runtime.InteropServices.ComTypes;
 namespace Stubs
 {
 	[Guid("CD3B09F1-26FB-41CD-B3F2-E178DFD3BCC6")]
-	[ComVisible(true)]
 	public partial class RenlaLiaControl : Control, IWiz, ComTypes.IConnectionPointContainer
 	{
 		private const float HiMetricPerInch = 2540f;
