@@ -24,9 +24,14 @@ using ComTypes = System.Runtime.InteropServices.ComTypes;
 namespace Stubs
 {
 	[Guid("CD3B09F1-26FB-41CD-B3F2-E178DFD3BCC6")]
+	[TypeDescriptionProvider(typeof(BarcodePropertiesProvider))]
 	public partial class RenlaLiaControl : Control, IWiz, ComTypes.IConnectionPointContainer
 	{
 		private const float HiMetricPerInch = 2540f;
+
+		// The grid's category of the barcode properties; Mono's grid shows nothing where a category and a
+		// property share a name, so it is not "Barcode".
+		private const string BarcodeCategory = "Barcode control";
 
 		// HiMetric units in one unit of each enumUNIT_OF_MEASURE member.
 		private static readonly float[] HiMetricPerUnit = { 1f, 2.54f, 2540f / 1440f, 2540f, 100f, 1000f, 2540f / 72f };
@@ -90,43 +95,43 @@ namespace Stubs
 		private float FromUnit(float value) { return value * HiMetricPerUnit[(int)UnitOfMeasure]; }
 
 		#region Properties
-		[Category("Barcode")] public string Barcode { get => Get<string>(); set => Set(value ?? ""); }
-		[Category("Barcode")] public string TopText { get => Get<string>(); set => Set(value ?? ""); }
-		[Category("Barcode")] public string BottomText { get => Get<string>(); set => Set(value ?? ""); }
-		[Category("Barcode")] public enumORIENTATION Orientation { get => Get<enumORIENTATION>(); set => Set(value); }
-		[Category("Barcode")] public enumB_T_POSITION BarcodeTextPosition { get => Get<enumB_T_POSITION>(); set => Set(value); }
-		[Category("Barcode")] public bool BarcodeTextVisible { get => Get<bool>(); set => Set(value); }
-		[Category("Barcode")] public enumALIGNMENT TopTextAlignment { get => Get<enumALIGNMENT>(); set => Set(value); }
-		[Category("Barcode")] public enumALIGNMENT BottomTextAlignment { get => Get<enumALIGNMENT>(); set => Set(value); }
-		[Category("Barcode")] public bool StretchBarcodeText { get => Get<bool>(); set => Set(value); }
-		[Category("Barcode")] public bool BearerBars { get => Get<bool>(); set => Set(value); }
-		[Category("Barcode")] public float BarcodeHeight { get => ToUnit(Get<float>()); set => Set(FromUnit(value)); }
-		[Category("Barcode")] public Font BarcodeTextFont { get => Get<Font>(); set => Set(value); }
-		[Category("Barcode")] public Font TopTextFont { get => Get<Font>(); set => Set(value); }
-		[Category("Barcode")] public Font BottomTextFont { get => Get<Font>(); set => Set(value); }
-		[Category("Barcode")] public enumBORDER Border { get => Get<enumBORDER>(); set => Set(value); }
-		[Category("Barcode")] public float NarrowBarWidth { get => ToUnit(Get<float>()); set => Set(FromUnit(value)); }
-		[Category("Barcode")] public enumQUIET_ZONE QuietZone { get => Get<enumQUIET_ZONE>(); set => Set(value); }
-		[Category("Barcode")] public enumBAR_RATIO WideToNarrowRatio { get => Get<enumBAR_RATIO>(); set => Set(value); }
-		[Category("Barcode")] public enumSYMBOLOGY Symbology { get => Get<enumSYMBOLOGY>(); set => Set(value); }
-		[Category("Barcode")] public enumOPTIONAL_CHECK OptionalCheckChar { get => Get<enumOPTIONAL_CHECK>(); set => Set(value); }
-		[Category("Barcode")] public enumUNIT_OF_MEASURE UnitOfMeasure { get => Get<enumUNIT_OF_MEASURE>(); set => Set(value); }
-		[Category("Barcode")] public float PictureWidth { get => ToUnit(Get<float>()); set => Set(FromUnit(value)); }
-		[Category("Barcode")] public float PictureHeight { get => ToUnit(Get<float>()); set => Set(FromUnit(value)); }
-		[Category("Barcode")] public float BarcodeWidth => ToUnit(Arrange().SymbolWidth);
-		[Category("Barcode")] public float QuietZoneWidth => ToUnit(Arrange().QuietWidth);
-		[Category("Barcode")] public float QuietZoneHeight => ToUnit(Arrange().QuietHeight);
-		[Category("Barcode")] public enumPDF417_ERROR_CORRECTION_LEVEL PDF417ErrorCorrectionLevel { get => Get<enumPDF417_ERROR_CORRECTION_LEVEL>(); set => Set(value); }
-		[Category("Barcode")] public int PDF417Columns { get => Get<int>(); set => Set(value); }
-		[Category("Barcode")] public bool PDF417Truncated { get => Get<bool>(); set => Set(value); }
-		[Category("Barcode")] public enumPDF417_ROW_HEIGHT PDF417RowHeight { get => Get<enumPDF417_ROW_HEIGHT>(); set => Set(value); }
-		[Category("Barcode")] public enumDATAMATRIX_SIZE DataMatrixSize { get => Get<enumDATAMATRIX_SIZE>(); set => Set(value); }
-		[Category("Barcode")] public enumQRCODE_SIZE QRCodeSize { get => Get<enumQRCODE_SIZE>(); set => Set(value); }
-		[Category("Barcode")] public enumQRCODE_ERROR_CORRECTION_LEVEL QRCodeErrorCorrectionLevel { get => Get<enumQRCODE_ERROR_CORRECTION_LEVEL>(); set => Set(value); }
-		[Category("Barcode")] public enumBKSTYLE BackStyle { get => Get<enumBKSTYLE>(); set => Set(value); }
-		[Category("Barcode")] public override Color BackColor { get => Get<Color>(); set => Set(value); }
-		[Category("Barcode")] public override Color ForeColor { get => Get<Color>(); set => Set(value); }
-		[Category("Barcode")] public new bool AutoSize { get => Get<bool>(); set => Set(value); }
+		[Category(BarcodeCategory)] public string Barcode { get => Get<string>(); set => Set(value ?? ""); }
+		[Category(BarcodeCategory)] public string TopText { get => Get<string>(); set => Set(value ?? ""); }
+		[Category(BarcodeCategory)] public string BottomText { get => Get<string>(); set => Set(value ?? ""); }
+		[Category(BarcodeCategory)] public enumORIENTATION Orientation { get => Get<enumORIENTATION>(); set => Set(value); }
+		[Category(BarcodeCategory)] public enumB_T_POSITION BarcodeTextPosition { get => Get<enumB_T_POSITION>(); set => Set(value); }
+		[Category(BarcodeCategory)] public bool BarcodeTextVisible { get => Get<bool>(); set => Set(value); }
+		[Category(BarcodeCategory)] public enumALIGNMENT TopTextAlignment { get => Get<enumALIGNMENT>(); set => Set(value); }
+		[Category(BarcodeCategory)] public enumALIGNMENT BottomTextAlignment { get => Get<enumALIGNMENT>(); set => Set(value); }
+		[Category(BarcodeCategory)] public bool StretchBarcodeText { get => Get<bool>(); set => Set(value); }
+		[Category(BarcodeCategory)] public bool BearerBars { get => Get<bool>(); set => Set(value); }
+		[Category(BarcodeCategory)] public float BarcodeHeight { get => ToUnit(Get<float>()); set => Set(FromUnit(value)); }
+		[Category(BarcodeCategory)] public Font BarcodeTextFont { get => Get<Font>(); set => Set(value); }
+		[Category(BarcodeCategory)] public Font TopTextFont { get => Get<Font>(); set => Set(value); }
+		[Category(BarcodeCategory)] public Font BottomTextFont { get => Get<Font>(); set => Set(value); }
+		[Category(BarcodeCategory)] public enumBORDER Border { get => Get<enumBORDER>(); set => Set(value); }
+		[Category(BarcodeCategory)] public float NarrowBarWidth { get => ToUnit(Get<float>()); set => Set(FromUnit(value)); }
+		[Category(BarcodeCategory)] public enumQUIET_ZONE QuietZone { get => Get<enumQUIET_ZONE>(); set => Set(value); }
+		[Category(BarcodeCategory)] public enumBAR_RATIO WideToNarrowRatio { get => Get<enumBAR_RATIO>(); set => Set(value); }
+		[Category(BarcodeCategory)] public enumSYMBOLOGY Symbology { get => Get<enumSYMBOLOGY>(); set => Set(value); }
+		[Category(BarcodeCategory)] public enumOPTIONAL_CHECK OptionalCheckChar { get => Get<enumOPTIONAL_CHECK>(); set => Set(value); }
+		[Category(BarcodeCategory)] public enumUNIT_OF_MEASURE UnitOfMeasure { get => Get<enumUNIT_OF_MEASURE>(); set => Set(value); }
+		[Category(BarcodeCategory)] public float PictureWidth { get => ToUnit(Get<float>()); set => Set(FromUnit(value)); }
+		[Category(BarcodeCategory)] public float PictureHeight { get => ToUnit(Get<float>()); set => Set(FromUnit(value)); }
+		[Category(BarcodeCategory)] public float BarcodeWidth => ToUnit(Arrange().SymbolWidth);
+		[Category(BarcodeCategory)] public float QuietZoneWidth => ToUnit(Arrange().QuietWidth);
+		[Category(BarcodeCategory)] public float QuietZoneHeight => ToUnit(Arrange().QuietHeight);
+		[Category(BarcodeCategory)] public enumPDF417_ERROR_CORRECTION_LEVEL PDF417ErrorCorrectionLevel { get => Get<enumPDF417_ERROR_CORRECTION_LEVEL>(); set => Set(value); }
+		[Category(BarcodeCategory)] public int PDF417Columns { get => Get<int>(); set => Set(value); }
+		[Category(BarcodeCategory)] public bool PDF417Truncated { get => Get<bool>(); set => Set(value); }
+		[Category(BarcodeCategory)] public enumPDF417_ROW_HEIGHT PDF417RowHeight { get => Get<enumPDF417_ROW_HEIGHT>(); set => Set(value); }
+		[Category(BarcodeCategory)] public enumDATAMATRIX_SIZE DataMatrixSize { get => Get<enumDATAMATRIX_SIZE>(); set => Set(value); }
+		[Category(BarcodeCategory)] public enumQRCODE_SIZE QRCodeSize { get => Get<enumQRCODE_SIZE>(); set => Set(value); }
+		[Category(BarcodeCategory)] public enumQRCODE_ERROR_CORRECTION_LEVEL QRCodeErrorCorrectionLevel { get => Get<enumQRCODE_ERROR_CORRECTION_LEVEL>(); set => Set(value); }
+		[Category(BarcodeCategory)] public enumBKSTYLE BackStyle { get => Get<enumBKSTYLE>(); set => Set(value); }
+		[Category(BarcodeCategory)] public override Color BackColor { get => Get<Color>(); set => Set(value); }
+		[Category(BarcodeCategory)] public override Color ForeColor { get => Get<Color>(); set => Set(value); }
+		[Category(BarcodeCategory)] public new bool AutoSize { get => Get<bool>(); set => Set(value); }
 
 		stdole.IFontDisp IWiz.BarcodeTextFont { get => new FontDisp(BarcodeTextFont); set => BarcodeTextFont = ((FontDisp)value).Font; }
 		stdole.IFontDisp IWiz.TopTextFont { get => new FontDisp(TopTextFont); set => TopTextFont = ((FontDisp)value).Font; }
@@ -482,14 +487,9 @@ namespace Stubs
 		#region Dialogs
 		public void ShowProperties()
 		{
-			using (var dialog = new Form { Text = "Barcode Properties", Size = new Size(420, 520), StartPosition = FormStartPosition.CenterParent })
+			using (var dialog = new Form { Text = "Barcode Properties", Size = new Size(420, 520), StartPosition = FormStartPosition.CenterScreen })
 			{
-				dialog.Controls.Add(new PropertyGrid
-				{
-					Dock = DockStyle.Fill,
-					BrowsableAttributes = new AttributeCollection(new CategoryAttribute("Barcode")),
-					SelectedObject = this,
-				});
+				dialog.Controls.Add(new PropertyGrid { Dock = DockStyle.Fill, SelectedObject = this });
 				dialog.ShowDialog(FindForm());
 			}
 		}
@@ -497,6 +497,32 @@ namespace Stubs
 		public void AboutBox()
 		{
 			MessageBox.Show("Barcode control stand-in: draws with ZXing.Net in place of the native ActiveX control.", "About");
+		}
+
+		/// <summary>
+		/// Describes the control by its barcode properties alone, so that the grid shows only those
+		/// (Mono's PropertyGrid ignores BrowsableAttributes).
+		/// </summary>
+		internal class BarcodePropertiesProvider : TypeDescriptionProvider
+		{
+			public BarcodePropertiesProvider() : base(TypeDescriptor.GetProvider(typeof(Control))) { }
+
+			public override ICustomTypeDescriptor GetTypeDescriptor(Type objectType, object instance)
+			{
+				return new BarcodeProperties(base.GetTypeDescriptor(objectType, instance));
+			}
+
+			private class BarcodeProperties : CustomTypeDescriptor
+			{
+				public BarcodeProperties(ICustomTypeDescriptor parent) : base(parent) { }
+
+				public override PropertyDescriptorCollection GetProperties(Attribute[] attributes)
+				{
+					return new PropertyDescriptorCollection(base.GetProperties(attributes).Cast<PropertyDescriptor>().Where(p => p.Category == BarcodeCategory).ToArray());
+				}
+
+				public override PropertyDescriptorCollection GetProperties() { return GetProperties(null); }
+			}
 		}
 		#endregion
 

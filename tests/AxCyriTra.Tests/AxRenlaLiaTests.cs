@@ -134,13 +134,14 @@ public class AxRenlaLiaTests
 					return;
 				Application.Idle -= idle;
 				grid = dialog.Controls.OfType<PropertyGrid>().Single();
-				var barcode = TypeDescriptor.GetProperties(grid.SelectedObject, grid.BrowsableAttributes.Cast<Attribute>().ToArray())["Barcode"];
-				barcode.SetValue(grid.SelectedObject, "987654");
 				dialog.Close();
 			};
 			Application.Idle += idle;
 			ax.ShowProperties();
 			Assert.Same(ax.GetOcx(), grid.SelectedObject);
+			var shown = TypeDescriptor.GetProperties(grid.SelectedObject);
+			Assert.Null(shown["Text"]); // the barcode properties alone
+			shown["Barcode"].SetValue(grid.SelectedObject, "987654");
 			Assert.Equal("987654", ax.Barcode);
 		}
 	}

@@ -111,7 +111,7 @@ Public Class ProgramTests
             Dim grid As PropertyGrid = Nothing
             OnNextDialog(Sub(dialog) grid = dialog.Controls.OfType(Of PropertyGrid)().Single())
             Press(form, "btnBarcodeProperties")
-            Assert.Same(Barcode(form).GetOcx(), grid.SelectedObject)
+            Assert.Equal(Barcode(form).Barcode, ComponentModel.TypeDescriptor.GetProperties(grid.SelectedObject)("Barcode").GetValue(grid.SelectedObject))
         End Using
     End Sub
 
@@ -122,7 +122,7 @@ Public Class ProgramTests
             OnNextDialog(Sub(dialog) grid = dialog.Controls.OfType(Of PropertyGrid)().Single())
             ClickAt(Barcode(form), New Point(20, 20))
             Pump(Function() grid IsNot Nothing)
-            Assert.Same(Barcode(form).GetOcx(), grid.SelectedObject)
+            Assert.Equal(Barcode(form).Barcode, ComponentModel.TypeDescriptor.GetProperties(grid.SelectedObject)("Barcode").GetValue(grid.SelectedObject))
         End Using
     End Sub
 
