@@ -35,8 +35,7 @@ namespace AxCyriTra
 		[AttributeUsage(AttributeTargets.Class)]
 		public sealed class ClsidAttribute : Attribute
 		{
-			public ClsidAttribute(string clsid) { Value = clsid; }
-			public string Value { get; }
+			public ClsidAttribute(string clsid) { }
 		}
 
 		public class ConnectionPointCookie
@@ -75,22 +74,22 @@ namespace AxCyriTra
 		public void EndInit()
 		{
 			initializing = false;
-			CreateOcx(clsid);
+			CreateOcx();
 		}
 
 		protected override void OnHandleCreated(EventArgs e)
 		{
 			base.OnHandleCreated(e);
 			if (!initializing)
-				CreateOcx(clsid);
+				CreateOcx();
 		}
 
-		private void CreateOcx(Guid guid)
+		private void CreateOcx()
 		{
 			if (ocx != null)
 				return;
 			var type = AppDomain.CurrentDomain.GetAssemblies().SelectMany(LoadableTypes)
-				.First(t => t.GUID == guid && t.IsClass && !t.IsImport);
+				.First(t => t.GUID == clsid && t.IsClass && !t.IsImport);
 			ocx = Activator.CreateInstance(type);
 			AttachInterfaces();
 			CreateSink();
