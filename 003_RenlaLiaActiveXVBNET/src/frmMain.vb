@@ -30,6 +30,7 @@ Public Class frmMain
         pvDlg.Document = m_printDoc
 
         pvDlg.ShowDialog(Me)
+        pvDlg.Dispose()
 
     End Sub
 
@@ -59,6 +60,7 @@ Public Class frmMain
         pvDlg.PrintPreviewControl.Zoom = 0.5      ' 50% zoom
         pvDlg.PrintPreviewControl.Columns = 2     ' Display pages side by side
         pvDlg.ShowDialog(Me)
+        pvDlg.Dispose()
 
     End Sub
 

@@ -411,11 +411,21 @@ namespace CyriTra
 		}
 
 		/// <summary>
-		/// Only suppresses finalization. Advised sinks and the connection point are left as they
-		/// are, so handlers must be removed to disconnect them.
+		/// Unadvises every sink still connected and releases the connection point.
 		/// </summary>
 		public void Dispose()
 		{
+			lock(this)
+			{
+				if(m_ConnectionPoint != null)
+				{
+					foreach(_IWizEvents_SinkHelper eventSink in m_aEventSinkHelpers)
+						m_ConnectionPoint.Unadvise(eventSink.m_dwCookie);
+					Marshal.ReleaseComObject(m_ConnectionPoint);
+					m_ConnectionPoint = null;
+					m_aEventSinkHelpers = null;
+				}
+			}
 			GC.SuppressFinalize(this);
 		}
 	}
