@@ -83,11 +83,18 @@ Public Class ProgramTests
         Return If(Directory.Exists(PdfFolder), Directory.GetFiles(PdfFolder, "*.pdf"), New String() {})
     End Function
 
-    ' The pages of the PDF that the queue writes after before, at 100 pixels an inch.
+    ' The pages of the PDF that the queue writes after before, at 100 pixels an inch. cups-pdf
+    ' writes the file while its job runs, so the file is read once no job is left in the queue.
     Private Shared Function PrintedPages(before As String()) As List(Of Bitmap)
         Pump(Function() PdfFiles().Except(before).Any(), 60000)
         Dim pdf = PdfFiles().Except(before).Single()
-        Threading.Thread.Sleep(500)
+        Dim ends = DateTime.Now.AddSeconds(60)
+        Do While DateTime.Now < ends
+            Using lpstat = Process.Start(New ProcessStartInfo("lpstat", "-o") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                If lpstat.StandardOutput.ReadToEnd() = "" Then Exit Do
+            End Using
+            Threading.Thread.Sleep(200)
+        Loop
         Dim prefix = Path.Combine(Path.GetTempPath(), Path.GetFileNameWithoutExtension(pdf))
         Process.Start("pdftoppm", $"-r 100 -png ""{pdf}"" ""{prefix}""").WaitForExit()
         Return Directory.GetFiles(Path.GetTempPath(), Path.GetFileName(prefix) & "-*.png").OrderBy(Function(f) f).Select(Function(f) New Bitmap(f)).ToList()
