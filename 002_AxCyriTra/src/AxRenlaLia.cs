@@ -307,7 +307,7 @@ namespace AxCyriTra
 			{ 
 				if ( ocx == null ) 
 					throw new InvalidActiveXStateException("BarcodeTextFont", ActiveXInvokeKind.PropertyGet);
-				return (Font)GetFontFromIFont(ocx.BarcodeTextFont);
+				return GetFontFromIFont(ocx.BarcodeTextFont);
 			}
 			set 
 			{ 
@@ -441,7 +441,7 @@ namespace AxCyriTra
 			{ 
 				if ( ocx == null ) 
 					throw new InvalidActiveXStateException("BottomTextFont", ActiveXInvokeKind.PropertyGet);
-				return (Font)GetFontFromIFont(ocx.BottomTextFont);
+				return GetFontFromIFont(ocx.BottomTextFont);
 			}
 			set 
 			{ 
@@ -575,7 +575,7 @@ namespace AxCyriTra
 			{ 
 				if ( ocx == null ) 
 					throw new InvalidActiveXStateException("Picture", ActiveXInvokeKind.PropertyGet);
-				return (Image)GetPictureFromIPicture(ocx.Picture);
+				return GetPictureFromIPicture(ocx.Picture);
 			}
 		}
 		
@@ -703,7 +703,7 @@ namespace AxCyriTra
 			{ 
 				if ( ocx == null ) 
 					throw new InvalidActiveXStateException("TopTextFont", ActiveXInvokeKind.PropertyGet);
-				return (Font)GetFontFromIFont(ocx.TopTextFont);
+				return GetFontFromIFont(ocx.TopTextFont);
 			}
 			set 
 			{ 
@@ -837,8 +837,7 @@ namespace AxCyriTra
 		{
 			if ( ocx == null )
 				throw new InvalidActiveXStateException("CopyToClipboard", ActiveXInvokeKind.MethodInvoke);
-			bool bReturnValue = (bool)ocx.CopyToClipboard();
-			return bReturnValue;
+			return ocx.CopyToClipboard();
 		}
 		
 		/// <summary>
@@ -848,8 +847,7 @@ namespace AxCyriTra
 		{
 			if ( ocx == null )
 				throw new InvalidActiveXStateException("CopyToClipboardAsWMF", ActiveXInvokeKind.MethodInvoke);
-			bool bReturnValue = (bool)ocx.CopyToClipboardAsWMF();
-			return bReturnValue;
+			return ocx.CopyToClipboardAsWMF();
 		}
 		
 		/// <summary>
@@ -861,8 +859,7 @@ namespace AxCyriTra
 		{
 			if ( ocx == null )
 				throw new InvalidActiveXStateException("SaveAs", ActiveXInvokeKind.MethodInvoke);
-			bool bReturnValue = (bool)ocx.SaveAs(fileName, 100);
-			return bReturnValue;
+			return ocx.SaveAs(fileName, 100);
 		}
 		
 		public virtual bool SaveAs(
@@ -871,8 +868,7 @@ namespace AxCyriTra
 		{
 			if ( ocx == null )
 				throw new InvalidActiveXStateException("SaveAs", ActiveXInvokeKind.MethodInvoke);
-			bool bReturnValue = (bool)ocx.SaveAs(fileName, zoomPercent);
-			return bReturnValue;
+			return ocx.SaveAs(fileName, zoomPercent);
 		}
 		
 		/// <summary>
@@ -894,15 +890,10 @@ namespace AxCyriTra
 		{
 			if ( ocx == null )
 				throw new InvalidActiveXStateException("Verify", ActiveXInvokeKind.MethodInvoke);
-			object[] OBJECTS = new object[1];
-			OBJECTS[0] = (object)"";
-			Object[] _temp_array = OBJECTS;
-			Type _type = typeof(CyriTra.IWiz);
 			// GetMethod fails with AmbiguousMatchException if IWiz ever exposes more than one
 			// Verify.
-			System.Reflection.MethodInfo _method = _type.GetMethod("Verify");
-			bool returnValue = (bool)_method.Invoke(ocx,_temp_array);
-			return returnValue;
+			System.Reflection.MethodInfo method = typeof(CyriTra.IWiz).GetMethod("Verify");
+			return (bool)method.Invoke(ocx, new object[] { "" });
 		}
 		
 		/// <summary>
@@ -913,8 +904,7 @@ namespace AxCyriTra
 		{
 			if ( ocx == null )
 				throw new InvalidActiveXStateException("Verify", ActiveXInvokeKind.MethodInvoke);
-			bool bReturnValue = (bool)ocx.Verify(barcode);
-			return bReturnValue;
+			return ocx.Verify(barcode);
 		}
 		
 		/// <summary>
@@ -926,18 +916,14 @@ namespace AxCyriTra
 		{
 			if ( ocx == null )
 				throw new InvalidActiveXStateException("GetStream", ActiveXInvokeKind.MethodInvoke);
-			System.Object lReturnValue = (System.Object)ocx.GetStream(100);
-			object oReturnValue = lReturnValue;			
-			return oReturnValue;
+			return ocx.GetStream(100);
 		}
 		
 		public virtual object GetStream(int zoomPercent) 
 		{
 			if ( ocx == null )
 				throw new InvalidActiveXStateException("GetStream", ActiveXInvokeKind.MethodInvoke);
-			System.Object lReturnValue = (System.Object)ocx.GetStream(zoomPercent);
-			object oReturnValue = lReturnValue;			
-			return oReturnValue;
+			return ocx.GetStream(zoomPercent);
 		}
 		
 		/// <summary>
@@ -949,8 +935,7 @@ namespace AxCyriTra
 		{
 			if ( ocx == null )
 				throw new InvalidActiveXStateException("SaveProperties", ActiveXInvokeKind.MethodInvoke);
-			bool bReturnValue = (bool)ocx.SaveProperties(progName);
-			return bReturnValue;
+			return ocx.SaveProperties(progName);
 		}
 		
 		public virtual bool LoadProperties(
@@ -958,8 +943,7 @@ namespace AxCyriTra
 		{
 			if ( ocx == null )
 				throw new InvalidActiveXStateException("LoadProperties", ActiveXInvokeKind.MethodInvoke);
-			bool bReturnValue = (bool)ocx.LoadProperties(progName);
-			return bReturnValue;
+			return ocx.LoadProperties(progName);
 		}
 		
 		#endregion

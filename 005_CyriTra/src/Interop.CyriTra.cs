@@ -110,7 +110,7 @@ namespace CyriTra
 			// The container is the object passed to the constructor; this is the first COM call
 			// made on it.
 			m_ConnectionPointContainer.FindConnectionPoint (ref g, out pCP);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) pCP;
+			m_ConnectionPoint = pCP;
 			// The list exists only while a connection point is held, so a remove before any add,
 			// or after the last remove, finds it null and does nothing.
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
@@ -468,7 +468,7 @@ namespace CyriTra
 			System.Runtime.InteropServices.ComTypes.IConnectionPoint pCP = null;
 			System.Guid g = new System.Guid (new byte[] {0xF5, 0x91, 0xCA, 0xC5, 0x5A, 0xCB, 0x95, 0x45, 0x99, 0x60, 0x71, 0xA0, 0x8B, 0xC8, 0x15, 0xE4});
 			m_ConnectionPointContainer.FindConnectionPoint (ref g, out pCP);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) pCP;
+			m_ConnectionPoint = pCP;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
