@@ -41,7 +41,7 @@ case "${1:-}" in
     dotnet test RenlaLia.slnx ;;
   start)
     dotnet build RenlaLia.slnx
-    mono 003_RenlaLiaActiveXVBNET/src/bin/Debug/net48/RenlaLiaActiveXVBNET.exe ;;
+    mono RenlaLiaActiveXVBNET/bin/Debug/net48/RenlaLiaActiveXVBNET.exe ;;
   *)
     echo "usage: ./run.sh test|start" >&2; exit 2 ;;
 esac
