@@ -34,7 +34,7 @@ namespace Stubs
 		private const string BarcodeCategory = "Barcode control";
 
 		// HiMetric units in one unit of each enumUNIT_OF_MEASURE member.
-		private static readonly float[] HiMetricPerUnit = { 1f, 2.54f, 2540f / 1440f, 2540f, 100f, 1000f, 2540f / 72f };
+		private static readonly float[] HiMetricPerUnit = { 1f, 2.54f, HiMetricPerInch / 1440f, HiMetricPerInch, 100f, 1000f, HiMetricPerInch / 72f };
 
 		private readonly Dictionary<string, object> values = new Dictionary<string, object>
 		{

@@ -6,7 +6,7 @@ Imports RenlaLiaActiveX_VBNET
 ' Windows Forms on Mono takes one UI thread at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' The example program's jobs, run through frmMain as the program builds it, with clicks as a user
+' What the example program does, run through frmMain as the program builds it, with clicks as a user
 ' gives them and the CUPS queue that writes PDFs into ~/PDF.
 Public Class ProgramTests
 
